@@ -1,0 +1,12 @@
+Partial Class cctListView
+
+    Private Sub InitializeComponent()
+        Me.SuspendLayout()
+        '
+        'cctListView
+        '
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class
