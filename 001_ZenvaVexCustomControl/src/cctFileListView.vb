@@ -93,9 +93,12 @@ Public Class cctFileListView
         'ビューの設定
         Me.SetDetail(View.Tile) = Me.mfnc_objDetailTable
         ' The default folder is listed as soon as the control is constructed.
-        Me.Details(View.Details) = Me.mfnc_objFileList
+        Me.BindData(View.Details) = Me.mfnc_objFileList
 
         m_blnAutoRefresh = False
+
+        '詳細メニュー
+        msub_setContextMenu()
     End Sub
 
     Private Sub msub_setContextMenu()
@@ -131,6 +134,10 @@ Public Class cctFileListView
         cmi.Text = "削除(&D)"
         cmi.Image = New System.Drawing.Bitmap(myAssembly.GetManifestResourceStream("ZenvaVex.CustomControl.page_white_delete.png"))
         cms.Items.Add(cmi)
+
+        For Each cmi In cms.Items
+            AddHandler cmi.Click, AddressOf MenuItem_Click
+        Next
     End Sub
 
     '======================================================================================
@@ -153,9 +160,9 @@ Public Class cctFileListView
                 If Me.Columns.Count = 0 Then
                     ' The column definitions are passed only the first time, while the control
                     ' has no columns yet.
-                    Me.Details(View.Details, Me.mfnc_objDetailTable) = Me.mfnc_objFileList
+                    Me.BindData(View.Details, Me.mfnc_objDetailTable) = Me.mfnc_objFileList
                 Else
-                    Me.Details(View.Details) = Me.mfnc_objFileList
+                    Me.BindData(View.Details) = Me.mfnc_objFileList
                 End If
 
                 '監視中のときはフォルダーを更新します
@@ -267,16 +274,16 @@ Public Class cctFileListView
         ' Every handled change reloads the whole list rather than updating a single item.
         Select Case e.ChangeType
             Case IO.WatcherChangeTypes.Changed
-                Me.Details(View.Details) = Me.mfnc_objFileList
+                Me.BindData(View.Details) = Me.mfnc_objFileList
             Case IO.WatcherChangeTypes.Created
-                Me.Details(View.Details) = Me.mfnc_objFileList
+                Me.BindData(View.Details) = Me.mfnc_objFileList
             Case IO.WatcherChangeTypes.Deleted
-                Me.Details(View.Details) = Me.mfnc_objFileList
+                Me.BindData(View.Details) = Me.mfnc_objFileList
         End Select
 
     End Sub
     Private Sub watcher_Renamed(ByVal source As Object, ByVal e As IO.RenamedEventArgs)
-        Me.Details(View.Details) = Me.mfnc_objFileList
+        Me.BindData(View.Details) = Me.mfnc_objFileList
     End Sub
     Private Function mfnc_objFileListDetail() As Data.DataTable
         Dim objTable As New Data.DataTable("FileList")
@@ -400,12 +407,12 @@ Public Class cctFileListView
                 End If
 
                 m_strDirectory = objFiles(0)
-                Me.Details(View.Details) = Me.mfnc_objFileList
+                Me.BindData(View.Details) = Me.mfnc_objFileList
 
             Else
                 'ファイルの時
                 FileSystem.FileCopy(objFiles(0), mfnc_strPath(m_strDirectory, True) & IO.Path.GetFileName(objFiles(0)))
-                Me.Details(View.Details) = Me.mfnc_objFileList
+                Me.BindData(View.Details) = Me.mfnc_objFileList
             End If
 
         Catch ex As Exception
@@ -436,7 +443,7 @@ Public Class cctFileListView
         'ドラッグドロップ操作を開始する
         Dim dde As DragDropEffects = Me.DoDragDrop(data, DragDropEffects.Copy)
         '更新
-        Me.Details(View.Details) = Me.mfnc_objFileList
+        Me.BindData(View.Details) = Me.mfnc_objFileList
     End Sub
     '======================================================================================
     'ダブルクリックイベント
@@ -514,6 +521,11 @@ Public Class cctFileListView
     WriteOnly Property AutoRefresh() As Boolean    'プロパティ：ビューの自動更新
         Set(value As Boolean)
             m_blnAutoRefresh = value
+            If m_blnAutoRefresh Then
+                gsub_ConnectFileSystemWatcher()
+            Else
+                gsub_DisconnectFileSystemWatcher()
+            End If
         End Set
     End Property
 
@@ -522,6 +534,7 @@ Public Class cctFileListView
     End Sub
 
     Public Overrides Sub Refresh()
+        Me.BindData(View.Details) = Me.mfnc_objFileList
     End Sub
 
 End Class

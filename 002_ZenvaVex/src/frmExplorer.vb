@@ -205,6 +205,7 @@ Public Class frmExplorer
         ' on.
         m_objCommand = DirectCast(sender, cctPathButton)
 #Enable Warning BC42016 ' 型 'Object' から型 'cctPathButton' への暗黙的な変換。
+        Me.Timer1.Start()
 #Disable Warning BC42016 ' 型 'Object' から型 'String' への暗黙的な変換。
 #Disable Warning BC42016 ' 型 'Object' から型 'String' への暗黙的な変換。
         msub_setFileList(sender.path, sender.filepatern)
@@ -278,6 +279,7 @@ Public Class frmExplorer
                 ' The newly added button becomes the current one, so a pattern change or delete
                 ' acts on it until another button is clicked.
                 m_objCommand = newFolder
+                Me.Timer1.Start()
             End If
         End With
     End Sub
@@ -330,6 +332,7 @@ Public Class frmExplorer
                     Me.m_objCommand.Dispose()
 
                     Me.CctFileListView1.ViewClear()
+                    Me.Timer1.Stop()
                     m_objCommand = Nothing
                     Me.Text = fcst_strProgramName
                     m_blnClear = True
