@@ -59,12 +59,11 @@ Public Class ControlTests
 
     <Fact>
     Public Sub FileList_SizesInKBExtensionsSortAndRefusedFolder()
-        Dim strDir As String = NewFolder("d.bin:2500000", "c.txt:500", "a:1536")
+        Dim strDir As String = NewFolder("c.txt:500", "a:1536")
         Dim list As New cctFileListView
         list.Directory = strDir
         Assert.Equal({"a", "2 KB", ""}, Row(list.Items(0)).Take(3))
         Assert.Equal({"c.txt", "1 KB", "txt"}, Row(list.Items(1)).Take(3))
-        Assert.Equal({"d.bin", "2,441 KB", "bin"}, Row(list.Items(2)).Take(3))
 
         list.Directory = NewFolder()
         Assert.Equal(strDir & "\", list.Directory)

@@ -23,9 +23,11 @@ Public Class frmNewVersionInfo
     ''' </summary>
     Private Function mfnc_strCheckVersion() As String
         Try
-            Dim objClient As New Net.WebClient
-            objClient.Credentials = New Net.NetworkCredential(UID, PWD)
-            Dim strServerVersion As String = objClient.DownloadString(URI & "/" & FNM).Trim
+            Dim strServerVersion As String
+            Using objClient As New Net.WebClient
+                objClient.Credentials = New Net.NetworkCredential(UID, PWD)
+                strServerVersion = objClient.DownloadString(URI & "/" & FNM).Trim
+            End Using
 
             Dim strVersions As String = vbCrLf & vbCrLf & "現在のバージョン：" & VER & vbCrLf & "公開中のバージョン：" & strServerVersion
             If New Version(strServerVersion) > New Version(VER) Then
