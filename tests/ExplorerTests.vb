@@ -205,14 +205,19 @@ Public Class ExplorerTests
             Dim dragged() As String = Nothing
             AddHandler list.DragEnter, Sub(s, e) dragged = e.Data.GetData(DataFormats.FileDrop)
             AddHandler list.QueryContinueDrag, Sub(s, e) e.Action = DragAction.Cancel
-            ' Mono's drag loop waits for the pointer to move.
+            ' Mono's drag loop goes on when the pointer moves, so it is kept moving until the drag ends.
             Dim point As Point = list.PointToScreen(New Point(40, 40))
+            Dim blnDone As Boolean = False
             Dim mover As New Threading.Thread(Sub()
-                                                  Threading.Thread.Sleep(500)
-                                                  Process.Start("xdotool", "mousemove " & point.X & " " & point.Y & " mousemove_relative 5 5").WaitForExit()
+                                                  For i As Integer = 1 To 30
+                                                      If blnDone Then Exit For
+                                                      Process.Start("xdotool", "mousemove " & point.X + i Mod 2 * 5 & " " & point.Y).WaitForExit()
+                                                      Threading.Thread.Sleep(300)
+                                                  Next
                                               End Sub)
             mover.Start()
             Raise(list, "ItemDrag", New ItemDragEventArgs(MouseButtons.Left))
+            blnDone = True
             Assert.Equal({strDir & "\a.txt", strDir & "\c.txt"}, dragged)
         End Using
     End Sub
