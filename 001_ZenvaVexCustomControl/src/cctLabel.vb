@@ -59,7 +59,7 @@ Public Class cctLabel
             Dim sngWidth(intLength - 1) As Single
             Dim sngTotal As Single = 0
             For i As Integer = 0 To intLength - 1
-                sngWidth(i) = mfnc_sngCharWidth(e.Graphics, m_strCaption(i))
+                sngWidth(i) = e.Graphics.MeasureString(m_strCaption(i), Me.CaptionFont, PointF.Empty, StringFormat.GenericTypographic).Width
                 sngTotal += sngWidth(i)
             Next
             Dim sngGap As Single = (Me.ClientSize.Width - sngTotal) / (intLength - 1)
@@ -70,8 +70,4 @@ Public Class cctLabel
             Next
         End Using
     End Sub
-
-    Private Function mfnc_sngCharWidth(ByVal objGraphics As Graphics, ByVal chrValue As Char) As Single
-        Return objGraphics.MeasureString(chrValue, Me.CaptionFont, PointF.Empty, StringFormat.GenericTypographic).Width
-    End Function
 End Class
