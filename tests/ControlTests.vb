@@ -18,6 +18,8 @@ Public Class ControlTests
         values.Rows.Add("/data/a.csv", 1234.5, "x")
 
         list.BindData(View.Details, detail) = values
+        ' A second call builds the columns anew, not after the first ones.
+        list.BindData(View.Details, detail) = values
         Assert.Equal({"名前", "金額", "区分"}, list.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text))
         Assert.Equal({"100 Left", "80 Right", "60 Center"}, list.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Width & " " & c.TextAlign.ToString))
         Assert.Equal({"a.csv", "1,234.50", "x"}, Row(list.Items(0)))
@@ -29,17 +31,27 @@ Public Class ControlTests
     End Sub
 
     <Fact>
-    Public Sub ListView_ReportsMissingDefinitionDataAndCaption()
+    Public Sub ListView_ReportsMissingDefinitionDataCaptionAndBadCell()
         Dim list As New cctListView With {.ProgramName = "テスト"}
-        Using answers As New Answers(Answers.OK, Answers.OK, Answers.OK)
+        Dim detail As DataTable = list.DetailTable(2)
+        detail.Rows(0).ItemArray = {"名前", 100, "Left", ""}
+        detail.Rows(1).ItemArray = {"金額", 80, "Right", ""}
+        Dim values As New DataTable
+        values.Columns.Add("file")
+        values.Columns.Add("amount")
+        values.Rows.Add("a.csv", DBNull.Value)
+        Using answers As New Answers(Answers.OK, Answers.OK, Answers.OK, Answers.OK)
             list.BindData(View.Details) = New DataTable
             list.BindData(View.Details, list.DetailTable(1)) = Nothing
             list.SetDetail(View.Details) = list.DetailTable(1)
+            Assert.Empty(list.Columns)
+            list.BindData(View.Details, detail) = values
             Assert.Equal({"テスト|テーブル定義が登録されていません",
                           "テスト|データが登録されていません" & vbCrLf & "0 件ではなく未設定です。",
-                          "テスト|項目名が正しくセットされていません" & vbCrLf & "処理を中断します。"}, answers.Seen)
+                          "テスト|項目名が正しくセットされていません" & vbCrLf & "処理を中断します。"}, answers.Seen.Take(3))
+            ' The empty cell cannot be shown, and the reason comes back in the message.
+            Assert.Matches("^テスト\|.+", answers.Seen(3))
         End Using
-        Assert.Empty(list.Columns)
     End Sub
 
     <Fact>
@@ -88,8 +100,14 @@ Public Class ControlTests
             IO.File.WriteAllText(IO.Path.Combine(strNext, "y.txt"), "y")
             Assert.True(WaitFor(Function() Names(list).Contains("y.txt")))
 
+            ' A folder dropped on the list moves the watch too.
+            Dim strDropped As String = NewFolder("p.txt")
+            Raise(list, "DragDrop", DropArgs(strDropped))
+            IO.File.WriteAllText(IO.Path.Combine(strDropped, "q.txt"), "q")
+            Assert.True(WaitFor(Function() Names(list).Contains("q.txt")))
+
             list.AutoRefresh = False
-            IO.File.WriteAllText(IO.Path.Combine(strNext, "z.txt"), "z")
+            IO.File.WriteAllText(IO.Path.Combine(strDropped, "z.txt"), "z")
             Assert.False(WaitFor(Function() Names(list).Contains("z.txt"), 2))
         End Using
     End Sub
@@ -134,6 +152,8 @@ Public Class ControlTests
     Public Sub L6_AssociationAppendsQuotedFileOrThrows()
         Associate(".zvview", "/usr/bin/viewer -r %1")
         Assert.Equal("/usr/bin/viewer -r  ""/x/a.zvview""", cctFileListView.FindAssociatedExecutableFile("/x/a.zvview"))
+        Associate(".zvquote", "/usr/bin/viewer ""%1""")
+        Assert.Equal("/usr/bin/viewer  ""/x/a.zvquote""", cctFileListView.FindAssociatedExecutableFile("/x/a.zvquote"))
         Assert.Throws(Of Exception)(Function() cctFileListView.FindAssociatedExecutableFile("/x/a.zvview", "edit"))
         Assert.Throws(Of Exception)(Function() cctFileListView.FindAssociatedExecutableFile("/x/a.zvunknown"))
     End Sub

@@ -409,6 +409,12 @@ Public Class cctFileListView
                 m_strDirectory = objFiles(0)
                 Me.BindData(View.Details) = Me.mfnc_objFileList
 
+                '監視中のときはフォルダーを更新します
+                If m_blnWatch Then
+                    gsub_DisconnectFileSystemWatcher()
+                    gsub_ConnectFileSystemWatcher()
+                End If
+
             Else
                 'ファイルの時
                 FileSystem.FileCopy(objFiles(0), mfnc_strPath(m_strDirectory, True) & IO.Path.GetFileName(objFiles(0)))
@@ -416,7 +422,7 @@ Public Class cctFileListView
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, m_strProgramName)
         End Try
 
     End Sub
@@ -505,9 +511,10 @@ Public Class cctFileListView
         If regkey Is Nothing Then
             Throw New Exception("見つかりませんでした。")
         End If
-        ' The %1 placeholder is removed and the quoted file name is appended, so a command of
-        ' app.exe %1 becomes app.exe  "C:\a.txt" (two spaces).
-        Dim str As String = CStr(regkey.GetValue("")).Replace("%1", "") & " """ & fileName & """"
+        ' The %1 placeholder, with its quotes when it has them, is removed and the quoted file
+        ' name is appended, so a command of app.exe %1 or app.exe "%1" becomes
+        ' app.exe  "C:\a.txt" (two spaces).
+        Dim str As String = CStr(regkey.GetValue("")).Replace("""%1""", "").Replace("%1", "") & " """ & fileName & """"
         regkey.Close()
 
         Return str

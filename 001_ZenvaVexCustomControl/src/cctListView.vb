@@ -72,8 +72,7 @@ Public Class cctListView
             Dim alignColumn As HorizontalAlignment = HorizontalAlignment.Left
             Dim strAlign As String = ""
             Dim strDispName As String = ""
-            ' Any exception ends the build without a message and leaves the columns made so
-            ' far.
+            ' Any exception ends the build with its message and leaves the columns made so far.
             Try
                 Me.Items.Clear()
                 Me.Columns.Clear()
@@ -100,6 +99,7 @@ Public Class cctListView
                     End With
                 Next
             Catch ex As Exception
+                mfnc_strSetDetail = ex.Message
             End Try
         Else
             mfnc_strSetDetail = "テーブル定義が登録されていません"
@@ -122,6 +122,7 @@ Public Class cctListView
                     Me.Items.Clear()
                     Try
                         If objValueTable.Columns.Count > 0 Then
+                            Me.Columns.Clear()
                             For intRow = 0 To intMax
                                 With objDetailTable.Rows(intRow)
                                     If .Item(0).ToString.Trim.Length > 0 Then
@@ -140,6 +141,7 @@ Public Class cctListView
                             Next
                         End If
                     Catch ex As Exception
+                        mfnc_strBindData = ex.Message
                     End Try
                     If mfnc_strBindData.Trim.Length = 0 Then
                         Dim intColumn As Integer
@@ -178,6 +180,7 @@ Public Class cctListView
                 mfnc_strBindData = "テーブル定義が登録されていません"
             End If
         Catch ex As Exception
+            mfnc_strBindData = ex.Message
         End Try
     End Function
     Private Function mfnc_strBindData(ByVal objValueTable As DataTable) As String

@@ -23,6 +23,10 @@ Public Class cctPathButton
     Private Sub Me_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
         Me.BackColor = m_colClick
     End Sub
+    Private Sub Me_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseUp
+        ' Released outside the button no click follows, so the colour is restored here too.
+        Me.BackColor = m_colNormal
+    End Sub
 
     Sub New()
         '処理都合上。インスタンス作成時の定義
@@ -105,7 +109,7 @@ Public Class cctPathButton
                 Me.Refresh()
             End If
         Catch ex As Exception
-
+            If blnMessage Then MsgBox(ex.Message, MsgBoxStyle.Critical, m_strProgramName)
         End Try
         Return blnOK
     End Function

@@ -62,8 +62,12 @@ Public Class frmExplorer
             End If
 
             ' Converts bytes to whole MB. For example, 10,737,418,240 bytes is shown as 10,240 MB.
-            strTitle = strTitle & " - " & strDriveType & " / 全容量：" & Format(objDrive.TotalSize / 1024 / 1024, "#,##0") _
-                 & " MB  空き容量：" & Format(objDrive.TotalFreeSpace / 1024 / 1024, "#,##0") & " MB"
+            ' The sizes, too, are read only when the drive is ready.
+            strTitle = strTitle & " - " & strDriveType
+            If objDrive.IsReady Then
+                strTitle = strTitle & " / 全容量：" & Format(objDrive.TotalSize / 1024 / 1024, "#,##0") _
+                     & " MB  空き容量：" & Format(objDrive.TotalFreeSpace / 1024 / 1024, "#,##0") & " MB"
+            End If
         End If
 
         Return strTitle
@@ -96,8 +100,9 @@ Public Class frmExplorer
 
         objInfo.PNM = Me.fcst_strProgramName
         objInfo.URI = "ftp://updates.example/Version"  'Ver 11 対応:ver3.0.0
-        objInfo.UID = "updateuser"                     'Ver 11 対応:ver3.0.0
-        objInfo.PWD = "<FTP_PASSWORD>"                 'Ver 11 対応:ver3.0.0
+        ' The user and password are read from the settings in ZenvaVex.exe.config (App.config).
+        objInfo.UID = System.Configuration.ConfigurationManager.AppSettings("UpdateUser")         'Ver 11 対応:ver3.0.0
+        objInfo.PWD = System.Configuration.ConfigurationManager.AppSettings("UpdatePassword")     'Ver 11 対応:ver3.0.0
         ' The version file name follows the assembly name, for example "MyApp.txt".
         objInfo.FNM = My.Application.Info.AssemblyName & ".txt"
         objInfo.VER = My.Application.Info.Version.ToString
@@ -224,8 +229,9 @@ Public Class frmExplorer
             msub_setFileInfoClear()
         Else
             ' Keeps only the drive letter of the root. For example, "C:\Users" gives "C:\", which
-            ' becomes "C".
+            ' becomes "C". A network share ("\\server\share") has no drive, so the title shows none.
             m_strDrive = Mid(Path.GetPathRoot(strPath), 1, 1)
+            If m_strDrive = "\" Then m_strDrive = ""
             Me.Text = mfnc_strTitle()
             msub_setFileInfoClear()
         End If
@@ -363,11 +369,11 @@ Public Class frmExplorer
                     MsgBox(strMsg, MsgBoxStyle.Exclamation, Me.fcst_strProgramName)
                 End If
 
+                Dim intButtons As Integer = flpFolder.Controls.Count
                 msub_AddFolderButton(aryFileName(0), True)
 
-                ' Uses the current button's pattern, which is "*" when the dropped folder was just
-                ' added.
-                msub_setFileList(aryFileName(0), m_objCommand.FilePatern)
+                ' Lists the folder with the new button's pattern "*", only when its button was added.
+                If flpFolder.Controls.Count > intButtons Then msub_setFileList(aryFileName(0), m_objCommand.FilePatern)
 
                 Me.optViewFile.Checked = True
             End If
