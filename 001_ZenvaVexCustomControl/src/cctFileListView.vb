@@ -241,7 +241,7 @@ Public Class cctFileListView
                 ' CInt rounds to the nearest whole KB rather than up, so 1536 bytes gives "2
                 ' KB" and 500 bytes gives 0; any result of 0, including an empty file, is
                 ' shown as "1 KB".
-                If CStr(CInt(objFileInfo.Length / 1024)) = 0 Then
+                If CInt(objFileInfo.Length / 1024) = 0 Then
                     strFileSize = "1 KB"
                 Else
                     strFileSize = Format(CInt(objFileInfo.Length / 1024), "#,##0") & " KB"
@@ -441,7 +441,7 @@ Public Class cctFileListView
                 ' The array grows by one per selected item; with nothing selected it stays
                 ' Nothing.
                 ReDim Preserve strFiles(0 To iSelectedIndex)
-                strFiles(iSelectedIndex) = mfnc_strPath(m_strDirectory, True) & sender.SelectedItems.Item(iSelectedIndex).Text.ToString
+                strFiles(iSelectedIndex) = mfnc_strPath(m_strDirectory, True) & sender.SelectedItems.Item(iSelectedIndex).Text
             Next iSelectedIndex
         End If
         'ドロップの際に必要なデータを入れるDataObjectを作成
@@ -469,7 +469,7 @@ Public Class cctFileListView
 
             For iSelectedIndex = 0 To sender.SelectedItems.Count - 1
                 ReDim Preserve strFiles(0 To iSelectedIndex)
-                strFiles(iSelectedIndex) = mfnc_strPath(m_strDirectory, True) & sender.SelectedItems.Item(iSelectedIndex).Text.ToString
+                strFiles(iSelectedIndex) = mfnc_strPath(m_strDirectory, True) & sender.SelectedItems.Item(iSelectedIndex).Text
 
                 Try
                     Select Case IO.Path.GetExtension(strFiles(iSelectedIndex)).ToLower

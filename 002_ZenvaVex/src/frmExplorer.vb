@@ -138,8 +138,8 @@ Public Class frmExplorer
     Private Function mfnc_strDriveSize(ByVal lngFreeSize As Long, ByVal lngTotalSize As Long) As String
         Dim strResult As String = ""
 
-        Dim dblFreeSize As Double = CDbl(lngFreeSize)
-        Dim dblToTalSize As Double = CDbl(lngTotalSize)
+        Dim dblFreeSize As Double = lngFreeSize
+        Dim dblToTalSize As Double = lngTotalSize
         Dim lngDiv As Integer = 0
 
         ' Divides until the total is under 1024, so lngDiv counts the steps. Each case below
@@ -192,7 +192,7 @@ Public Class frmExplorer
         Dim strSize As String = ""
         ' CInt rounds to the nearest whole KB, so files under about half a KB round to 0 and are
         ' shown as 1 KB. For example, 300 bytes becomes 1 KB and 1,600 bytes becomes 2 KB.
-        If CStr(CInt(CctFileListView1.FileSize / 1024)) = 0 Then
+        If CInt(CctFileListView1.FileSize / 1024) = 0 Then
             strSize = "1 KB"
         Else
             strSize = Format(CInt(CctFileListView1.FileSize / 1024), "#,##0") & " KB"
