@@ -191,10 +191,9 @@ Public Class cctFileListView
     End Property
     'デフォルトの列情報設定用プロパティ
     Private Function mfnc_objDetailTable() As Data.DataTable
-        Dim objCctLBV As New cctListView
         ' Rows 0 to 3 are filled below, in the same order as the four columns of
         ' mfnc_objFileListDetail.
-        Dim objDetailTable As Data.DataTable = objCctLBV.DetailTable(4)
+        Dim objDetailTable As Data.DataTable = Me.DetailTable(4)
 
         objDetailTable.Rows(0).Item(0) = "名前"
         objDetailTable.Rows(0).Item(1) = "300"    'Width
@@ -447,7 +446,7 @@ Public Class cctFileListView
         'ドロップの際に必要なデータを入れるDataObjectを作成
         Dim data As New DataObject(DataFormats.FileDrop, strFiles)
         'ドラッグドロップ操作を開始する
-        Dim dde As DragDropEffects = Me.DoDragDrop(data, DragDropEffects.Copy)
+        Me.DoDragDrop(data, DragDropEffects.Copy)
         '更新
         Me.BindData(View.Details) = Me.mfnc_objFileList
     End Sub
@@ -465,7 +464,6 @@ Public Class cctFileListView
             ' Matches AppWinStyle.NormalFocus; with Wait False, Shell returns without waiting
             ' for the program.
             Const STARTUP_NORMAL = 1
-            Dim nRetValue As Long = 0
 
             For iSelectedIndex = 0 To sender.SelectedItems.Count - 1
                 ReDim Preserve strFiles(0 To iSelectedIndex)
@@ -476,9 +474,9 @@ Public Class cctFileListView
                         Case ".exe", ".com"
                             ' The path is quoted so that a path containing spaces reaches
                             ' Shell as one argument.
-                            nRetValue = Shell("""" & strFiles(iSelectedIndex) & """", STARTUP_NORMAL, False, -1)
+                            Shell("""" & strFiles(iSelectedIndex) & """", STARTUP_NORMAL, False, -1)
                         Case Else
-                            nRetValue = Shell(FindAssociatedExecutableFile(strFiles(iSelectedIndex)), STARTUP_NORMAL, False, -1)
+                            Shell(FindAssociatedExecutableFile(strFiles(iSelectedIndex)), STARTUP_NORMAL, False, -1)
                     End Select
 
                 Catch ex As Exception

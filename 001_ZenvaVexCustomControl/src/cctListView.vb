@@ -71,7 +71,6 @@ Public Class cctListView
             Dim intRow As Integer
             Dim alignColumn As HorizontalAlignment = HorizontalAlignment.Left
             Dim strAlign As String = ""
-            Dim strDispName As String = ""
             ' Any exception ends the build with its message and leaves the columns made so far.
             Try
                 Me.Items.Clear()
@@ -118,7 +117,6 @@ Public Class cctListView
                     Dim intRow As Integer
                     Dim alignColumn As HorizontalAlignment = HorizontalAlignment.Left
                     Dim strAlign As String = ""
-                    Dim strDispName As String = ""
                     Me.Items.Clear()
                     Try
                         If objValueTable.Columns.Count > 0 Then

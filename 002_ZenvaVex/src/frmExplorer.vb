@@ -95,7 +95,6 @@ Public Class frmExplorer
     End Sub
 
     Private Sub msub_CheckVersion()
-        Dim objAsm As System.Reflection.Assembly = System.Reflection.Assembly.GetExecutingAssembly()
         Dim objInfo As New frmNewVersionInfo()
 
         objInfo.PNM = Me.fcst_strProgramName
@@ -257,9 +256,6 @@ Public Class frmExplorer
     End Sub
 
     Private Sub msub_AddFolderButton(ByVal strPath As String, Optional ByVal blnMessage As Boolean = False)
-        Dim strMessage As String = ""
-        strMessage = "ファイル検索パターンを入力してください"
-
         Dim newFolder As New cctPathButton
 
         With newFolder
