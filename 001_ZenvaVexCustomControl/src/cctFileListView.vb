@@ -461,9 +461,7 @@ Public Class cctFileListView
 
             Dim iSelectedIndex As Integer = 0
 
-            ' Matches AppWinStyle.NormalFocus; with Wait False, Shell returns without waiting
-            ' for the program.
-            Const STARTUP_NORMAL = 1
+            ' With Wait False, Shell returns without waiting for the program.
 
             For iSelectedIndex = 0 To sender.SelectedItems.Count - 1
                 ReDim Preserve strFiles(0 To iSelectedIndex)
@@ -474,9 +472,9 @@ Public Class cctFileListView
                         Case ".exe", ".com"
                             ' The path is quoted so that a path containing spaces reaches
                             ' Shell as one argument.
-                            Shell("""" & strFiles(iSelectedIndex) & """", STARTUP_NORMAL, False, -1)
+                            Shell("""" & strFiles(iSelectedIndex) & """", AppWinStyle.NormalFocus, False, -1)
                         Case Else
-                            Shell(FindAssociatedExecutableFile(strFiles(iSelectedIndex)), STARTUP_NORMAL, False, -1)
+                            Shell(FindAssociatedExecutableFile(strFiles(iSelectedIndex)), AppWinStyle.NormalFocus, False, -1)
                     End Select
 
                 Catch ex As Exception
