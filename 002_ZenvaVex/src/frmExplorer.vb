@@ -9,7 +9,7 @@ Public Class frmExplorer
     Private m_strProject As String = ""
     Private m_strDrive As String = ""
 
-    Private toolStripNumeric1 As ToolStripControlHost
+    Private toolStripDrive As ToolStripControlHost
 
     Private m_objCommand As cctPathButton
     Private m_intInterval As Integer = 0
@@ -124,7 +124,7 @@ Public Class frmExplorer
                 btnDrive.Name = "Drive_" & strDrive(i)
                 btnDrive.Text = strDrive(i)
 
-                toolStripNumeric1 = New ToolStripControlHost(btnDrive)
+                toolStripDrive = New ToolStripControlHost(btnDrive)
             Next
         Catch ex As Exception
 
@@ -138,45 +138,45 @@ Public Class frmExplorer
         Dim strResult As String = ""
 
         Dim dblFreeSize As Double = lngFreeSize
-        Dim dblToTalSize As Double = lngTotalSize
-        Dim lngDiv As Integer = 0
+        Dim dblTotalSize As Double = lngTotalSize
+        Dim intDiv As Integer = 0
 
-        ' Divides until the total is under 1024, so lngDiv counts the steps. Each case below
+        ' Divides until the total is under 1024, so intDiv counts the steps. Each case below
         ' multiplies back once, so the unit shown is one step smaller. For example, 5,368,709,120
         ' bytes divides three times to 5.0, then becomes 5,120 MB. Sizes of 1024 TB or more get no
         ' unit and are not multiplied back.
-        While dblToTalSize >= 1024.0
+        While dblTotalSize >= 1024.0
             dblFreeSize /= 1024.0
-            dblToTalSize /= 1024.0
-            lngDiv += 1
+            dblTotalSize /= 1024.0
+            intDiv += 1
         End While
 
         Dim strTani As String = ""
-        Select Case lngDiv
+        Select Case intDiv
             Case 0
                 strTani = "B"
             Case 1
                 strTani = "B"
                 dblFreeSize *= 1024.0
-                dblToTalSize *= 1024.0
+                dblTotalSize *= 1024.0
             Case 2
                 strTani = "KB"
                 dblFreeSize *= 1024.0
-                dblToTalSize *= 1024.0
+                dblTotalSize *= 1024.0
             Case 3
                 strTani = "MB"
                 dblFreeSize *= 1024.0
-                dblToTalSize *= 1024.0
+                dblTotalSize *= 1024.0
             Case 4
                 strTani = "GB"
                 dblFreeSize *= 1024.0
-                dblToTalSize *= 1024.0
+                dblTotalSize *= 1024.0
             Case 5
                 strTani = "TB"
                 dblFreeSize *= 1024.0
-                dblToTalSize *= 1024.0
+                dblTotalSize *= 1024.0
         End Select
-        strResult = "空き容量：" & Format(dblFreeSize, "#,##0") & strTani & " / 全体容量：" & Format(dblToTalSize, "#,##0") & strTani
+        strResult = "空き容量：" & Format(dblFreeSize, "#,##0") & strTani & " / 全体容量：" & Format(dblTotalSize, "#,##0") & strTani
 
         Return strResult
     End Function
