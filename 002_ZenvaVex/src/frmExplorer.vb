@@ -28,6 +28,8 @@ Public Class frmExplorer
 
         If m_strDrive.Length > 0 Then
             Dim objDrive As New System.IO.DriveInfo(m_strDrive)
+            ' Asked once, so the label and the sizes follow the same answer.
+            Dim blnReady As Boolean = objDrive.IsReady
             Dim strDriveType As String = ""
             Select Case objDrive.DriveType
                 Case IO.DriveType.CDRom
@@ -56,7 +58,7 @@ Public Class frmExplorer
 
             strTitle = strTitle & " / " & m_strDrive & " ドライブ"
             ' Volume label and file system are read only when the drive is ready.
-            If objDrive.IsReady Then
+            If blnReady Then
                 strTitle = strTitle & " ( " & objDrive.VolumeLabel & " )"
                 strTitle = strTitle & " / ファイルシステム " & objDrive.DriveFormat
             End If
@@ -64,7 +66,7 @@ Public Class frmExplorer
             ' Converts bytes to whole MB. For example, 10,737,418,240 bytes is shown as 10,240 MB.
             ' The sizes, too, are read only when the drive is ready.
             strTitle = strTitle & " - " & strDriveType
-            If objDrive.IsReady Then
+            If blnReady Then
                 strTitle = strTitle & " / 全容量：" & Format(objDrive.TotalSize / 1024 / 1024, "#,##0") _
                      & " MB  空き容量：" & Format(objDrive.TotalFreeSpace / 1024 / 1024, "#,##0") & " MB"
             End If
