@@ -1,7 +1,9 @@
 # Stand-ins for the Windows machine that ZenvaVex expects, sourced by start.sh and tests/run.sh
 # (as root: it writes /etc/hosts and serves FTP on port 21).
-# - Drive C: the work folder $ZV_WORK holds "C:\", a link to the folder that stands for drive C
-#   ($ZV_DRIVE_C, the user's home by default); the program runs from there.
+# - Drive C: the work folder $ZV_WORK holds "C:\" and "C:", links to the folder that stands for
+#   drive C ($ZV_DRIVE_C, the user's home by default); the program runs from there. "C:" serves
+#   the paths that MONO_IOMAP maps ("C:\x" becomes "C:/x"); drive-c.c, built here and
+#   preloaded, sends the paths that Mono's FileInfo asks for literally there too.
 # - File associations: a Mono registry (MONO_REGISTRY_PATH), copied from stubs/registry with
 #   this folder's path filled in; .txt opens with stubs/open-file.sh.
 # - Update server: Debian's pyftpdlib serves stubs/ftp as updateuser on port 21, and
@@ -10,6 +12,9 @@ stubs=$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)
 export ZV_WORK=${ZV_WORK:-${TMPDIR:-/tmp}/zenvavex}
 mkdir -p "$ZV_WORK"
 ln -sfn "${ZV_DRIVE_C:-$HOME}" "$ZV_WORK/C:\\"
+ln -sfn "${ZV_DRIVE_C:-$HOME}" "$ZV_WORK/C:"
+gcc -shared -fPIC -o "$ZV_WORK/drive-c.so" "$stubs/drive-c.c" -ldl
+export LD_PRELOAD="$ZV_WORK/drive-c.so"
 rm -rf "$ZV_WORK/registry"
 cp -r "$stubs/registry" "$ZV_WORK/registry"
 sed -i "s|@STUBS@|$stubs|" "$ZV_WORK/registry/ClassesRoot/txtfile/shell/open/command/values.xml"
