@@ -11,8 +11,9 @@
 stubs=$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)
 export ZV_WORK=${ZV_WORK:-${TMPDIR:-/tmp}/zenvavex}
 mkdir -p "$ZV_WORK"
-ln -sfn "${ZV_DRIVE_C:-$HOME}" "$ZV_WORK/C:\\"
-ln -sfn "${ZV_DRIVE_C:-$HOME}" "$ZV_WORK/C:"
+drive_c=${ZV_DRIVE_C:-$HOME}
+ln -sfn "$drive_c" "$ZV_WORK/C:\\"
+ln -sfn "$drive_c" "$ZV_WORK/C:"
 gcc -shared -fPIC -o "$ZV_WORK/drive-c.so" "$stubs/drive-c.c" -ldl
 export LD_PRELOAD="$ZV_WORK/drive-c.so"
 rm -rf "$ZV_WORK/registry"
