@@ -190,6 +190,11 @@ Public Class ExplorerTests
             Assert.True(IO.File.Exists(IO.Path.Combine(strDir, "x.txt")))
             Assert.Equal({"a.txt", "x.txt"}, Names(frm.CctFileListView1))
 
+            ' A file of the listed folder dropped back on the list is left as it is.
+            Raise(frm.CctFileListView1, "DragDrop", DropArgs(IO.Path.Combine(strDir, "a.txt")))
+            Assert.Equal(10L, New IO.FileInfo(IO.Path.Combine(strDir, "a.txt")).Length)
+            Assert.Equal({"a.txt", "x.txt"}, Names(frm.CctFileListView1))
+
             Raise(frm.CctFileListView1, "DragDrop", DropArgs(strOther))
             Assert.Equal({"x.txt", "y.txt"}, Names(frm.CctFileListView1))
         End Using

@@ -416,7 +416,10 @@ Public Class cctFileListView
 
             Else
                 'ファイルの時
-                FileSystem.FileCopy(objFiles(0), mfnc_strPath(m_strDirectory, True) & IO.Path.GetFileName(objFiles(0)))
+                ' A file that already lies in the listed folder is not copied onto itself: Mono's
+                ' copy would empty it. Both paths are compared with "/" as separator, in full.
+                Dim strCopyPath As String = mfnc_strPath(m_strDirectory, True) & IO.Path.GetFileName(objFiles(0))
+                If IO.Path.GetFullPath(strCopyPath.Replace("\", "/")) <> IO.Path.GetFullPath(strFilePath.Replace("\", "/")) Then FileSystem.FileCopy(objFiles(0), strCopyPath)
                 Me.BindData(View.Details) = Me.mfnc_objFileList
             End If
 
